@@ -33,7 +33,7 @@ Public Class frmMain
     Dim flgMove As Boolean
     Dim intPointX As Integer
     Dim intPointY As Integer
-    Dim intScale As Double = 1
+    Dim intScale As Integer = 1
     Dim intBaseSize As Integer = 50
     Dim datAnimation As DateTime = DateTime.Now
     Dim intStartUp As Integer = 0
@@ -100,7 +100,7 @@ Public Class frmMain
         Dim intHour As Integer
         Dim intMinute As Integer
         Dim intSecond As Integer
-        Dim intScaling As Double
+        Dim intScaling As Single
 
         Dim intFlgStatus As Integer
 
@@ -351,7 +351,7 @@ Public Class frmMain
         Dim intHour As Integer
         Dim intMinute As Integer
         Dim intSecond As Integer
-        Dim intScaling As Double
+        Dim intScaling As Single
 
         Dim intDrawHour As Integer
         Dim intDrawMinute As Integer
@@ -780,7 +780,7 @@ Public Class frmMain
         ' Skin.dat. intCount rises only for accepted folders, so mnuSkins, lstSkins, arySkins and
         ' xmlSkins share one index per skin. mnuSkins has 51 slots, so a 52nd skin fails.
         For Each strPath In System.IO.Directory.GetDirectories("Skin")
-            If File.Exists(strPath & "\Skin.xml") = True And File.Exists(strPath & "\Skin.dat") Then
+            If File.Exists(Path.Combine(strPath, "Skin.xml")) = True And File.Exists(Path.Combine(strPath, "Skin.dat")) Then
 
                 mnuSkins(intCount) = New System.Windows.Forms.ToolStripMenuItem()
                 mnuSkins(intCount).Name = "mnuSkins" & intCount.ToString("00")
@@ -792,10 +792,10 @@ Public Class frmMain
                 mnuSkinChange.DropDownItems.AddRange(New ToolStripItem() {mnuSkins(intCount)})
                 AddHandler mnuSkins(intCount).Click, AddressOf SelectSkin
 
-                aryTemp = allTemp.HashtableLoad(strPath & "\Skin.dat")
+                aryTemp = allTemp.HashtableLoad(Path.Combine(strPath, "Skin.dat"))
                 arySkins.Add(aryTemp)
                 Dim xmlSkin = New Skin()
-                xmlTemp = xmlSkin.SettingRead(strPath & "\Skin.xml")
+                xmlTemp = xmlSkin.SettingRead(Path.Combine(strPath, "Skin.xml"))
                 xmlSkins.Add(xmlTemp)
 
                 '時計の枠関係
