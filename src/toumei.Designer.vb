@@ -80,6 +80,7 @@ Partial Class toumei
         Me.Controls.Add(Me.TrackBar1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "toumei"
+        Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "toumei"
         CType(Me.TrackBar1, System.ComponentModel.ISupportInitialize).EndInit()
