@@ -4,37 +4,39 @@ Imports SealCharacterWatch
 Public Class RuleTests
     Inherits ClockTest
 
-    ''' <summary>Gives every public property of obj a value of its own.</summary>
-    Private Shared Sub Fill(ByVal obj As Object)
-        Dim n As Integer = 1
+    ''' <summary>Gives every public property of obj a value of its own, and returns them by name.</summary>
+    Private Shared Function Fill(ByVal obj As Object) As Dictionary(Of String, Object)
+        Dim values As New Dictionary(Of String, Object)
         For Each p In obj.GetType().GetProperties()
-            n += 1
+            Dim n As Integer = values.Count + 2
             Select Case p.PropertyType
-                Case GetType(String) : p.SetValue(obj, "v" & n)
-                Case GetType(Integer) : p.SetValue(obj, n)
-                Case GetType(Double) : p.SetValue(obj, n / 100)
-                Case GetType(Boolean) : p.SetValue(obj, True)
+                Case GetType(String) : values(p.Name) = "v" & n
+                Case GetType(Integer) : values(p.Name) = n
+                Case GetType(Double) : values(p.Name) = n / 100
+                Case GetType(Boolean) : values(p.Name) = True
             End Select
+            p.SetValue(obj, values(p.Name))
         Next
-    End Sub
+        Return values
+    End Function
 
-    Private Shared Sub AssertSameProperties(ByVal expected As Object, ByVal actual As Object)
-        For Each p In expected.GetType().GetProperties()
-            Assert.True(Equals(p.GetValue(expected), p.GetValue(actual)), p.Name)
+    Private Shared Sub AssertHolds(ByVal values As Dictionary(Of String, Object), ByVal actual As Object)
+        For Each p In actual.GetType().GetProperties()
+            Assert.True(Equals(values(p.Name), p.GetValue(actual)), p.Name)
         Next
     End Sub
 
     <Fact>
     Public Sub SkinAndSettingsXmlRoundTrip()
         Dim xD As New Skin()
-        Fill(xD)
+        Dim values As Dictionary(Of String, Object) = Fill(xD)
         xD.SettingWrite()
-        AssertSameProperties(xD, New Skin().SettingRead("Skin.xml"))
+        AssertHolds(values, New Skin().SettingRead("Skin.xml"))
 
         Dim sTemp As New Settings()
-        Fill(sTemp)
+        values = Fill(sTemp)
         sTemp.SettingWrite()
-        AssertSameProperties(sTemp, New Settings().SettingRead())
+        AssertHolds(values, New Settings().SettingRead())
     End Sub
 
     <Fact>
@@ -78,6 +80,7 @@ Public Class RuleTests
 
         Dim table As Hashtable = New AllObject().HashtableLoad("Skin.dat")
         Assert.Equal(2, table.Count)
+        Assert.IsType(Of AllObject)(table("Red"))
         Dim red As Bitmap = table("Red").Obj
         Dim blue As Bitmap = table("Blue").Obj
         Assert.Equal(New Size(3, 2), red.Size)
