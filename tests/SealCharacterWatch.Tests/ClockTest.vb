@@ -13,7 +13,6 @@ Public MustInherit Class ClockTest
     Public Shared ReadOnly Sample As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Skin", "Sample")
     Public Shared ReadOnly BaseBlue As Color = Color.FromArgb(60, 90, 160)
     Public Shared ReadOnly DialWhite As Color = Color.FromArgb(250, 250, 240)
-    Public Shared ReadOnly BodyBrown As Color = Color.FromArgb(200, 170, 130)
     Public Shared ReadOnly Face1Pink As Color = Color.FromArgb(255, 200, 210)
     Public Shared ReadOnly Face2Red As Color = Color.FromArgb(230, 80, 100)
     Public Shared ReadOnly GlyphNavy As Color = Color.FromArgb(30, 40, 90)

@@ -94,11 +94,14 @@ Public Class RuleTests
         AddSkin("Sample", Sub(s)
                               s.CharacterSeq = 0
                               s.DialPlateSeq = 11
+                              s.HourSeq = 0
+                              s.MinuteSeq = 0
+                              s.SecondSeq = 0
                           End Sub)
         Start()
         Click(Clock.mnuSize400)
         Pump(800)
-        ' Neither the body nor the dial plate: the base shows through.
+        ' Neither the body, the dial plate nor a hand: the base shows through.
         AssertPixel(BaseBlue, 130, 220)
         AssertPixel(BaseBlue, 30, 30)
         Clock.Dispose()
