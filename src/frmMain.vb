@@ -513,6 +513,8 @@ Public Class frmMain
     End Sub
 
     Private Sub Form1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        ' Mono does not end the program while the tray icon is still shown, so it is hidden first.
+        icoTaskTray.Visible = False
 
         ' Settings are taken from the live window and menu state when the form is disposed. This
         ' is skipped when no skin loaded.
