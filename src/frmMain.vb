@@ -155,9 +155,14 @@ Public Class frmMain
                         intFlgStatus = 0
                     End If
                     ' Body and face share the Character case, and face frame intAnimationCount(0)
-                    ' is drawn over the body at its own offset. Skin offsets are in base-image
-                    ' pixels and scale with the clock.
+                    ' is drawn over the body at its own offset, from the set the Face time window
+                    ' picks. Skin offsets are in base-image pixels and scale with the clock.
                     g.DrawImage(Me.bmpBody(intFlgStatus), intX - bmpBody(intFlgStatus).Width * intScaling / 2 + xmlSkins(intSkinID).CharacterX * intScaling, intY - bmpBody(intFlgStatus).Height * intScaling / 2 + xmlSkins(intSkinID).CharacterY * intScaling, bmpBody(intFlgStatus).Width * intScaling, bmpBody(intFlgStatus).Height * intScaling)
+                    If dat.Hour >= xD.FaceTimeStart And dat.Hour < xD.FaceTimeEnd Then
+                        intFlgStatus = 1
+                    Else
+                        intFlgStatus = 0
+                    End If
                     g.DrawImage(bmpFace(intFlgStatus)(intAnimationCount(0)), intX - (bmpFace(intFlgStatus)(intAnimationCount(0)).Width * intScaling) / 2 + xmlSkins(intSkinID).FaceX * intScaling, intY - (bmpFace(intFlgStatus)(intAnimationCount(0)).Height * intScaling) / 2 + xmlSkins(intSkinID).FaceY * intScaling, bmpFace(intFlgStatus)(intAnimationCount(0)).Width * intScaling, bmpFace(intFlgStatus)(intAnimationCount(0)).Height * intScaling)
                 Case "Hour"
                     If dat.Hour >= xD.HourTimeStart And dat.Hour < xD.HourTimeEnd Then
@@ -438,6 +443,11 @@ Public Class frmMain
                         intFlgStatus = 0
                     End If
                     g.DrawImage(Me.bmpBody(intFlgStatus), intX - bmpBody(intFlgStatus).Width * intScaling / 2 + xmlSkins(intSkinID).CharacterX * intScaling, intY - bmpBody(intFlgStatus).Height * intScaling / 2 + xmlSkins(intSkinID).CharacterY * intScaling, bmpBody(intFlgStatus).Width * intScaling, bmpBody(intFlgStatus).Height * intScaling)
+                    If dat.Hour >= xD.FaceTimeStart And dat.Hour < xD.FaceTimeEnd Then
+                        intFlgStatus = 1
+                    Else
+                        intFlgStatus = 0
+                    End If
                     g.DrawImage(bmpFace(intFlgStatus)(intAnimationCount(0)), intX - (bmpFace(intFlgStatus)(intAnimationCount(0)).Width * intScaling) / 2 + xmlSkins(intSkinID).FaceX * intScaling, intY - (bmpFace(intFlgStatus)(intAnimationCount(0)).Height * intScaling) / 2 + xmlSkins(intSkinID).FaceY * intScaling, bmpFace(intFlgStatus)(intAnimationCount(0)).Width * intScaling, bmpFace(intFlgStatus)(intAnimationCount(0)).Height * intScaling)
 
                 Case "Hour"
@@ -594,8 +604,8 @@ Public Class frmMain
             bmpFaces(x) = arySkins(intSkinID).Item(strTemp(x)).Obj
         Next
 
-        ' bmpFace holds two frame arrays. The draw code picks index 1 by the Character time
-        ' window; it is Nothing when both Face times are 0.
+        ' bmpFace holds two frame arrays. The draw code picks index 1 by the Face time window;
+        ' it is Nothing when both Face times are 0.
         bmpFace.Clear()
         bmpFace.Add(bmpFaces)
 
@@ -1112,9 +1122,9 @@ Public Class frmMain
             Dim xD As Skin = xmlSkins(intSkinID)
             Dim intFlgStatus As Integer
 
-            ' The face set follows the Character time window, the same test the draw code uses to
+            ' The face set follows the Face time window, the same test the draw code uses to
             ' index bmpFace.
-            If intHour >= xD.CharacterTimeStart And intHour < xD.CharacterTimeEnd Then
+            If intHour >= xD.FaceTimeStart And intHour < xD.FaceTimeEnd Then
                 intFlgStatus = 1
             Else
                 intFlgStatus = 0

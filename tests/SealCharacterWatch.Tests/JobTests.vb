@@ -45,7 +45,11 @@ Public Class JobTests
 
     <Fact>
     Public Sub FacePlaysItsFramesAtTheHalfMinuteThenReturnsToFrameZero()
-        AddSkin("Sample")
+        ' The body's second image all day, while the face has one set: its Face times stay 0.
+        AddSkin("Sample", Sub(s)
+                              s.Character02ID = "Body"
+                              s.CharacterTimeEnd = 24
+                          End Sub)
         Start()
         Click(Clock.mnuSize400)
         Dim seenFrame1 As Boolean = False
