@@ -610,10 +610,10 @@ Public Class frmMain
         bmpFace.Add(bmpFaces)
 
         '--2種類目
-        strTemp = xD.Face02ID.Split(",")
         If xD.FaceTimeStart = 0 And xD.FaceTimeEnd = 0 Then
             bmpFace.Add(Nothing)
         Else
+            strTemp = xD.Face02ID.Split(",")
             ReDim bmpFaces(strTemp.Length)
             For x = 0 To strTemp.Length - 1
                 bmpFaces(x) = arySkins(intSkinID).Item(strTemp(x)).Obj

@@ -6,7 +6,8 @@ Public Class JobTests
 
     <Fact>
     Public Sub StartLoadsTheSampleSkinAtTheDefaultSize()
-        AddSkin("Sample")
+        ' A skin with one face set names no second one.
+        AddSkin("Sample", Sub(s) s.Face02ID = Nothing)
         Start()
         Dim item As ToolStripMenuItem = Clock.mnuSkinChange.DropDownItems(0)
         Assert.Equal(1, Clock.mnuSkinChange.DropDownItems.Count)
