@@ -147,7 +147,7 @@ Public Class frmMain
                     Else
                         intFlgStatus = 0
                     End If
-                    g.DrawImage(Me.bmpDialPlate(intFlgStatus), intX - bmpDialPlate(intFlgStatus).Width * intScaling / 2, intX - bmpDialPlate(intFlgStatus).Width * intScaling / 2, bmpDialPlate(intFlgStatus).Width * intScaling, bmpDialPlate(intFlgStatus).Height * intScaling)
+                    g.DrawImage(Me.bmpDialPlate(intFlgStatus), intX - bmpDialPlate(intFlgStatus).Width * intScaling / 2, intY - bmpDialPlate(intFlgStatus).Height * intScaling / 2, bmpDialPlate(intFlgStatus).Width * intScaling, bmpDialPlate(intFlgStatus).Height * intScaling)
                 Case "Character"
                     If dat.Hour >= xD.CharacterTimeStart And dat.Hour < xD.CharacterTimeEnd Then
                         intFlgStatus = 1
@@ -208,7 +208,7 @@ Public Class frmMain
                         intFlgStatus = 0
                     End If
 
-                    g.DrawImage(bmpLayer1(intFlgStatus), intX - bmpLayer1(intFlgStatus).Width * intScaling / 2, intX - bmpLayer1(intFlgStatus).Width * intScaling / 2, bmpLayer1(intFlgStatus).Width * intScaling, bmpLayer1(intFlgStatus).Height * intScaling)
+                    g.DrawImage(bmpLayer1(intFlgStatus), intX - bmpLayer1(intFlgStatus).Width * intScaling / 2, intY - bmpLayer1(intFlgStatus).Height * intScaling / 2, bmpLayer1(intFlgStatus).Width * intScaling, bmpLayer1(intFlgStatus).Height * intScaling)
                 Case "Layer2"
                     If dat.Hour >= xD.Layer2TimeStart And dat.Hour < xD.Layer2TimeEnd Then
                         intFlgStatus = 1
@@ -216,7 +216,7 @@ Public Class frmMain
                         intFlgStatus = 0
                     End If
 
-                    g.DrawImage(bmpLayer2(intFlgStatus), intX - bmpLayer2(intFlgStatus).Width * intScaling / 2, intX - bmpLayer2(intFlgStatus).Width * intScaling / 2, bmpLayer2(intFlgStatus).Width * intScaling, bmpLayer2(intFlgStatus).Height * intScaling)
+                    g.DrawImage(bmpLayer2(intFlgStatus), intX - bmpLayer2(intFlgStatus).Width * intScaling / 2, intY - bmpLayer2(intFlgStatus).Height * intScaling / 2, bmpLayer2(intFlgStatus).Width * intScaling, bmpLayer2(intFlgStatus).Height * intScaling)
                 Case "Layer3"
                     If dat.Hour >= xD.Layer3TimeStart And dat.Hour < xD.Layer3TimeEnd Then
                         intFlgStatus = 1
@@ -435,7 +435,7 @@ Public Class frmMain
                     Else
                         intFlgStatus = 0
                     End If
-                    g.DrawImage(Me.bmpDialPlate(intFlgStatus), intX - bmpDialPlate(intFlgStatus).Width * intScaling / 2, intX - bmpDialPlate(intFlgStatus).Width * intScaling / 2, bmpDialPlate(intFlgStatus).Width * intScaling, bmpDialPlate(intFlgStatus).Height * intScaling)
+                    g.DrawImage(Me.bmpDialPlate(intFlgStatus), intX - bmpDialPlate(intFlgStatus).Width * intScaling / 2, intY - bmpDialPlate(intFlgStatus).Height * intScaling / 2, bmpDialPlate(intFlgStatus).Width * intScaling, bmpDialPlate(intFlgStatus).Height * intScaling)
                 Case "Character"
                     If dat.Hour >= xD.CharacterTimeStart And dat.Hour < xD.CharacterTimeEnd Then
                         intFlgStatus = 1
@@ -490,14 +490,14 @@ Public Class frmMain
                     Else
                         intFlgStatus = 0
                     End If
-                    g.DrawImage(bmpLayer1(intFlgStatus), intX - bmpLayer1(intFlgStatus).Width * intScaling / 2, intX - bmpLayer1(intFlgStatus).Width * intScaling / 2, bmpLayer1(intFlgStatus).Width * intScaling, bmpLayer1(intFlgStatus).Height * intScaling)
+                    g.DrawImage(bmpLayer1(intFlgStatus), intX - bmpLayer1(intFlgStatus).Width * intScaling / 2, intY - bmpLayer1(intFlgStatus).Height * intScaling / 2, bmpLayer1(intFlgStatus).Width * intScaling, bmpLayer1(intFlgStatus).Height * intScaling)
                 Case "Layer2"
                     If dat.Hour >= xD.Layer2TimeStart And dat.Hour < xD.Layer2TimeEnd Then
                         intFlgStatus = 1
                     Else
                         intFlgStatus = 0
                     End If
-                    g.DrawImage(bmpLayer2(intFlgStatus), intX - bmpLayer2(intFlgStatus).Width * intScaling / 2, intX - bmpLayer2(intFlgStatus).Width * intScaling / 2, bmpLayer2(intFlgStatus).Width * intScaling, bmpLayer2(intFlgStatus).Height * intScaling)
+                    g.DrawImage(bmpLayer2(intFlgStatus), intX - bmpLayer2(intFlgStatus).Width * intScaling / 2, intY - bmpLayer2(intFlgStatus).Height * intScaling / 2, bmpLayer2(intFlgStatus).Width * intScaling, bmpLayer2(intFlgStatus).Height * intScaling)
                 Case "Layer3"
                     If dat.Hour >= xD.Layer3TimeStart And dat.Hour < xD.Layer3TimeEnd Then
                         intFlgStatus = 1
