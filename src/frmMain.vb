@@ -172,7 +172,7 @@ Public Class frmMain
                     End If
                     ' Hour angle in degrees from minutes past 12, minus 180 so that a zero reading
                     ' points up. At 3:30 this is 360 * 210 / 720 - 180 = -75.
-                    g.DrawImage(bmpHour(intFlgStatus), destinationPoints(bmpHour(intFlgStatus), 360 * (((intHour Mod 12) * 60) + intMinute) / 720 - 180, intX + xD.HourX, intY + xD.HourY, intScaling))
+                    g.DrawImage(bmpHour(intFlgStatus), destinationPoints(bmpHour(intFlgStatus), 360 * (((intHour Mod 12) * 60) + intMinute) / 720 - 180, intX + xD.HourX * intScaling, intY + xD.HourY * intScaling, intScaling))
 
                 Case "Minute"
                     If dat.Hour >= xD.MinuteTimeStart And dat.Hour < xD.MinuteTimeEnd Then
@@ -181,7 +181,7 @@ Public Class frmMain
                         intFlgStatus = 0
                     End If
                     ' At 45 minutes: 360 * 45 / 60 - 180 = 90.
-                    g.DrawImage(bmpMinute(intFlgStatus), destinationPoints(bmpMinute(intFlgStatus), 360 * intMinute / 60 - 180, intX + xD.MinuteX, intY + xD.MinuteY, intScaling))
+                    g.DrawImage(bmpMinute(intFlgStatus), destinationPoints(bmpMinute(intFlgStatus), 360 * intMinute / 60 - 180, intX + xD.MinuteX * intScaling, intY + xD.MinuteY * intScaling, intScaling))
 
                 Case "Second"
                     If dat.Hour >= xD.SecondTimeStart And dat.Hour < xD.SecondTimeEnd Then
@@ -189,7 +189,7 @@ Public Class frmMain
                     Else
                         intFlgStatus = 0
                     End If
-                    g.DrawImage(bmpSecond(intFlgStatus), destinationPoints(bmpSecond(intFlgStatus), 360 * intSecond / 60 - 180, intX + xD.SecondX, intY + xD.SecondY, intScaling))
+                    g.DrawImage(bmpSecond(intFlgStatus), destinationPoints(bmpSecond(intFlgStatus), 360 * intSecond / 60 - 180, intX + xD.SecondX * intScaling, intY + xD.SecondY * intScaling, intScaling))
 
                 Case "Logo"
                     If IsNothing(bmpLogo) = False Then
@@ -456,7 +456,7 @@ Public Class frmMain
                     Else
                         intFlgStatus = 0
                     End If
-                    g.DrawImage(bmpHour(intFlgStatus), destinationPoints(bmpHour(intFlgStatus), intDrawHour, intX + xD.HourX, intY + xD.HourY, intScaling))
+                    g.DrawImage(bmpHour(intFlgStatus), destinationPoints(bmpHour(intFlgStatus), intDrawHour, intX + xD.HourX * intScaling, intY + xD.HourY * intScaling, intScaling))
 
                 Case "Minute"
                     If dat.Hour >= xD.MinuteTimeStart And dat.Hour < xD.MinuteTimeEnd Then
@@ -464,7 +464,7 @@ Public Class frmMain
                     Else
                         intFlgStatus = 0
                     End If
-                    g.DrawImage(bmpMinute(intFlgStatus), destinationPoints(bmpMinute(intFlgStatus), intDrawMinute, intX + xD.MinuteX, intY + xD.MinuteY, intScaling))
+                    g.DrawImage(bmpMinute(intFlgStatus), destinationPoints(bmpMinute(intFlgStatus), intDrawMinute, intX + xD.MinuteX * intScaling, intY + xD.MinuteY * intScaling, intScaling))
 
                 Case "Second"
                     If dat.Hour >= xD.SecondTimeStart And dat.Hour < xD.SecondTimeEnd Then
@@ -472,7 +472,7 @@ Public Class frmMain
                     Else
                         intFlgStatus = 0
                     End If
-                    g.DrawImage(bmpSecond(intFlgStatus), destinationPoints(bmpSecond(intFlgStatus), intDrawSecond, intX + xD.SecondX, intY + xD.SecondY, intScaling))
+                    g.DrawImage(bmpSecond(intFlgStatus), destinationPoints(bmpSecond(intFlgStatus), intDrawSecond, intX + xD.SecondX * intScaling, intY + xD.SecondY * intScaling, intScaling))
 
                 Case "Logo"
                     If IsNothing(bmpLogo) = False Then
