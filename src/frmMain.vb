@@ -192,7 +192,7 @@ Public Class frmMain
                     g.DrawImage(bmpSecond(intFlgStatus), destinationPoints(bmpSecond(intFlgStatus), 360 * intSecond / 60 - 180, intX + xD.SecondX * intScaling, intY + xD.SecondY * intScaling, intScaling))
 
                 Case "Logo"
-                    If IsNothing(bmpLogo) = False Then
+                    If IsNothing(bmpLogo(0)) = False Then
                         If dat.Hour >= xD.LogoTimeStart And dat.Hour < xD.LogoTimeEnd Then
                             intFlgStatus = 1
                         Else
@@ -475,7 +475,7 @@ Public Class frmMain
                     g.DrawImage(bmpSecond(intFlgStatus), destinationPoints(bmpSecond(intFlgStatus), intDrawSecond, intX + xD.SecondX * intScaling, intY + xD.SecondY * intScaling, intScaling))
 
                 Case "Logo"
-                    If IsNothing(bmpLogo) = False Then
+                    If IsNothing(bmpLogo(0)) = False Then
                         If dat.Hour >= xD.LogoTimeStart And dat.Hour < xD.LogoTimeEnd Then
                             intFlgStatus = 1
                         Else
