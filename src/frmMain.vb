@@ -407,7 +407,7 @@ Public Class frmMain
         ' as the 90 the normal formula gives.
         intDrawSecond = 360 * intSecond / 60 / 360 * (IIf(blnSecondStart, -1 * intPercent, intPercent) * 360) - 180
         intDrawMinute = 360 * intMinute / 60 / 360 * (IIf(blnMinuteStart, -1 * intPercent, intPercent) * 360) - 180
-        intDrawHour = 360 * (intHour Mod 12 * 60 + intMinute) / (60 * 12) / 360 * (IIf(blnHourStart, -1 * intPercent, intPercent) * 360) - 180
+        intDrawHour = 360 * (intHour Mod 12 * 60 + IIf(blnHourStart, -dat.Minute, dat.Minute)) / (60 * 12) / 360 * (IIf(blnHourStart, -1 * intPercent, intPercent) * 360) - 180
         '----
 
         bmpBuffer = New Bitmap(intBaseSize * intScale, intBaseSize * intScale)
