@@ -126,12 +126,12 @@ Public Class Settings
         Try
             ' FileMode.Open throws when the file does not exist. The Catch below turns that into
             ' the default Settings.
-            Dim fs As New System.IO.FileStream("Setting.xml", System.IO.FileMode.Open)
+            Using fs As New System.IO.FileStream("Setting.xml", System.IO.FileMode.Open)
             'XML?t?@?C????????
             '?ԂɃ??A???C?Y
             oSettings = CType(serializer.Deserialize(fs), Settings)
             'close
-            fs.Close()
+            End Using
         Catch
 
         End Try

@@ -863,12 +863,12 @@ Public Class Skin
         Try
             ' FileMode.Open throws when the file does not exist. The Catch below turns that into
             ' the empty fallback.
-            Dim fs As New System.IO.FileStream(strFile, System.IO.FileMode.Open)
+            Using fs As New System.IO.FileStream(strFile, System.IO.FileMode.Open)
             'XML?t?@?C????????
             '?ԂɃ??A???C?Y
             oSkins = CType(serializer.Deserialize(fs), Skin)
             'close
-            fs.Close()
+            End Using
         Catch
 
         End Try

@@ -63,6 +63,7 @@ Public Class toumei
         tmpGraphicObj.DrawImage(tmpBmp, 0, 0)
         tmpGraphicObj.Dispose()
         tmpGr.Dispose()
+        tmpBmp.Dispose()
     End Sub
 
     Private Sub toumei_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
