@@ -127,10 +127,10 @@ Public Class Settings
             ' FileMode.Open throws when the file does not exist. The Catch below turns that into
             ' the default Settings.
             Using fs As New System.IO.FileStream("Setting.xml", System.IO.FileMode.Open)
-            'XML?t?@?C????????
-            '?ԂɃ??A???C?Y
-            oSettings = CType(serializer.Deserialize(fs), Settings)
-            'close
+                'XML?t?@?C????????
+                '?ԂɃ??A???C?Y
+                oSettings = CType(serializer.Deserialize(fs), Settings)
+                'close
             End Using
         Catch
 

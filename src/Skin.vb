@@ -864,10 +864,10 @@ Public Class Skin
             ' FileMode.Open throws when the file does not exist. The Catch below turns that into
             ' the empty fallback.
             Using fs As New System.IO.FileStream(strFile, System.IO.FileMode.Open)
-            'XML?t?@?C????????
-            '?ԂɃ??A???C?Y
-            oSkins = CType(serializer.Deserialize(fs), Skin)
-            'close
+                'XML?t?@?C????????
+                '?ԂɃ??A???C?Y
+                oSkins = CType(serializer.Deserialize(fs), Skin)
+                'close
             End Using
         Catch
 
