@@ -522,7 +522,7 @@ Public Class frmMain
         gD.Dispose()
     End Sub
 
-    Private Sub Form1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+    Private Sub frmMain_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         ' Mono does not end the program while the tray icon is still shown, so it is hidden first.
         icoTaskTray.Visible = False
 
@@ -766,7 +766,7 @@ Public Class frmMain
         SkinSet(lstSkins(sender.name))
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         '非表示にしとく
         Me.Visible = False
@@ -885,7 +885,7 @@ Public Class frmMain
     End Sub
 
 
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub frmMain_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
 
         ' Records where inside the form the button went down. While dragging, MouseMove shifts the
         ' form by the cursor's distance from that point, which keeps the grab point under the
@@ -898,14 +898,14 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub frmMain_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If flgMove = True Then
             Me.Top = Me.Top + e.Y - intPointY
             Me.Left = Me.Left + e.X - intPointX
         End If
     End Sub
 
-    Private Sub Form1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
+    Private Sub frmMain_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         If flgMove = True Then
             ' Clamps to the primary screen size captured at startup. Top and Left stop at 0.
             ' Bottom and right let the clock square run up to 30 px off-screen: on a 1080 px high

@@ -76,7 +76,7 @@ Public Class toumei
         toumeiflgMove = True
     End Sub
 
-    Private Sub Obake_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub toumei_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If toumeiflgMove = True Then
             ' e is relative to the form, so moving by the change from the grab point keeps the
             ' cursor on the same spot; grab at X 10, now at 13, Left grows by 3.
