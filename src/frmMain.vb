@@ -59,8 +59,8 @@ Public Class frmMain
     ''' Form.Opacity takes a fraction, where 1 is opaque. sukesuke keeps the value so it can be
     ''' saved on exit.
     ''' </summary>
-    Public Sub setSukesuke(ByVal intPercent As Double)
-        sukesuke = intPercent
+    Public Sub setSukesuke(ByVal dblOpacity As Double)
+        sukesuke = dblOpacity
         Me.Opacity = sukesuke
     End Sub
 
@@ -782,7 +782,7 @@ Public Class frmMain
         Dim intCount As Integer = 0
         Dim allTemp As AllObject
         allTemp = New AllObject
-        Dim intDeafalt As Integer = 0
+        Dim intDefault As Integer = 0
 
 
         'skinの読み込み
@@ -797,9 +797,9 @@ Public Class frmMain
                 mnuSkins(intCount) = New System.Windows.Forms.ToolStripMenuItem()
                 mnuSkins(intCount).Name = "mnuSkins" & intCount.ToString("00")
                 ' Drops the "Skin\" prefix, so "Skin\Seal" becomes "Seal", the name saved as
-                ' SkinID. If the saved name is not found, intDeafalt stays 0.
+                ' SkinID. If the saved name is not found, intDefault stays 0.
                 mnuSkins(intCount).Text = strPath.Substring(5)
-                If sTemp.SkinID = mnuSkins(intCount).Text Then intDeafalt = intCount
+                If sTemp.SkinID = mnuSkins(intCount).Text Then intDefault = intCount
                 lstSkins.Add("mnuSkins" & intCount.ToString("00"), intCount)
                 mnuSkinChange.DropDownItems.AddRange(New ToolStripItem() {mnuSkins(intCount)})
                 AddHandler mnuSkins(intCount).Click, AddressOf SelectSkin
@@ -852,7 +852,7 @@ Public Class frmMain
             Exit Sub
         End If
         'skin設定
-        SkinSet(intDeafalt)
+        SkinSet(intDefault)
 
         'セッティングを読み込んでるよー
         Me.Top = sTemp.DisplayTop
@@ -930,16 +930,16 @@ Public Class frmMain
     ''' Lays a hand bitmap out as a rotated rectangle for the three-point form of DrawImage:
     ''' upper-left, upper-right, lower-left. The image is centred across its width on the pivot
     ''' (intLeft, intTop) and runs along its height away from the pivot, so the pivot sits at the
-    ''' middle of its top edge. intRad is in degrees, despite its name.
+    ''' middle of its top edge.
     ''' </summary>
-    Private Function destinationPoints(ByVal bmpSauce As Bitmap, ByVal intRad As Integer, ByVal intLeft As Integer, ByVal intTop As Integer, ByVal intScaling As Double) As PointF()
+    Private Function destinationPoints(ByVal bmpSource As Bitmap, ByVal intDegree As Integer, ByVal intLeft As Integer, ByVal intTop As Integer, ByVal intScaling As Double) As PointF()
         '表示位置を算出します！
         Dim dblRad As Double
         Dim dblX As Double
         Dim dblY As Double
 
         ' Degrees to radians: 90 becomes about 1.5708.
-        dblRad = intRad / (180 / Math.PI)
+        dblRad = intDegree / (180 / Math.PI)
         dblX = intLeft
         dblY = intTop
 
@@ -952,21 +952,21 @@ Public Class frmMain
         Dim dblY3 As Double
 
         dblX1 = dblX _
-                + bmpSauce.Width * intScaling * CSng(Math.Cos(dblRad))
+                + bmpSource.Width * intScaling * CSng(Math.Cos(dblRad))
         dblY1 = dblY _
-                + bmpSauce.Width * intScaling * CSng(Math.Sin(dblRad))
+                + bmpSource.Width * intScaling * CSng(Math.Sin(dblRad))
 
         ' This point follows the rotated height axis (-sin, cos). At -180 degrees that axis points
         ' straight up, so a reading of zero makes the hand extend upward from the pivot toward 12.
         dblX2 = dblX _
-                - bmpSauce.Height * intScaling * CSng(Math.Sin(dblRad))
+                - bmpSource.Height * intScaling * CSng(Math.Sin(dblRad))
         dblY2 = dblY _
-                + bmpSauce.Height * intScaling * CSng(Math.Cos(dblRad))
+                + bmpSource.Height * intScaling * CSng(Math.Cos(dblRad))
 
         ' Half the scaled width along the rotated width axis. Subtracting it from all three points
         ' centres the image on the pivot.
-        dblX3 = bmpSauce.Width / 2 * intScaling * CSng(Math.Cos(dblRad))
-        dblY3 = bmpSauce.Width / 2 * intScaling * CSng(Math.Sin(dblRad))
+        dblX3 = bmpSource.Width / 2 * intScaling * CSng(Math.Cos(dblRad))
+        dblY3 = bmpSource.Width / 2 * intScaling * CSng(Math.Sin(dblRad))
 
 
         Return New PointF() _
