@@ -8,7 +8,7 @@ Public Class Settings
     ''' Held as text but exposed as Integer, so the XML carries a plain number. The default text "3"
     ''' reads back as 3, and the Integer setter keeps the text numeric for CInt.
     ''' </summary>
-    Private _Scaling As String = CStr(3)
+    Private _Scaling As String = "3"
     Private _DateDisplay As Boolean
     Private _TimeDisplay As Boolean
 
@@ -18,7 +18,7 @@ Public Class Settings
         _sukesuke = 1
         _DateDisplay = False
         _TimeDisplay = False
-        _SkinID = CStr(0)
+        _SkinID = "0"
     End Sub
 
     Public Property SkinID() As String
