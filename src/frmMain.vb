@@ -50,8 +50,8 @@ Public Class frmMain
     Dim ordSkins As New Hashtable
     Public strCreator As String
     Dim flgEmergency As Boolean = False
-    Dim intDisplayHeight As Object = Screen.PrimaryScreen.Bounds.Height
-    Dim intDisplayWidth As Object = Screen.PrimaryScreen.Bounds.Width
+    Dim intDisplayHeight As Integer = Screen.PrimaryScreen.Bounds.Height
+    Dim intDisplayWidth As Integer = Screen.PrimaryScreen.Bounds.Width
 
 
 
@@ -350,9 +350,6 @@ Public Class frmMain
         Dim gD As Graphics
         Dim intX As Integer
         Dim intY As Integer
-        Dim intYear As Integer
-        Dim intMonth As Integer
-        Dim intDay As Integer
         Dim intHour As Integer
         Dim intMinute As Integer
         Dim intSecond As Integer
@@ -364,9 +361,6 @@ Public Class frmMain
         Dim intFlgStatus As Integer
 
 
-        intYear = dat.Year
-        intMonth = dat.Month
-        intDay = dat.Day
         intHour = dat.Hour
         intMinute = dat.Minute
         intSecond = dat.Second
@@ -989,18 +983,8 @@ Public Class frmMain
         If tmrMain.Interval >= 1000 Then
             Dim dat As DateTime = DateTime.Now
 
-            Dim intYear As Integer
-            Dim intMonth As Integer
-            Dim intDay As Integer
-            Dim intHour As Integer
-            Dim intMinute As Integer
             Dim intSecond As Integer
 
-            intYear = dat.Year
-            intMonth = dat.Month
-            intDay = dat.Day
-            intHour = dat.Hour
-            intMinute = dat.Minute
             intSecond = dat.Second
 
             '時針もかねてだよー
