@@ -523,18 +523,18 @@ Public Class frmMain
         ' Settings are taken from the live window and menu state when the form is disposed. This
         ' is skipped when no skin loaded.
         If flgEmergency = False Then
-            Dim xD As New Settings
+            Dim sTemp As New Settings
 
 
-            xD.DisplayLeft = Me.Left
-            xD.DisplayTop = Me.Top
-            xD.TopMost = Me.TopMost
-            xD.sukesuke = sukesuke
-            xD.Scaling = intScale
-            xD.DateDisplay = mnuDateDisplay.Checked
-            xD.TimeDisplay = mnuTimeDisplay.Checked
-            xD.SkinID = mnuSkins(intSkinID).Text
-            xD.SettingWrite()
+            sTemp.DisplayLeft = Me.Left
+            sTemp.DisplayTop = Me.Top
+            sTemp.TopMost = Me.TopMost
+            sTemp.sukesuke = sukesuke
+            sTemp.Scaling = intScale
+            sTemp.DateDisplay = mnuDateDisplay.Checked
+            sTemp.TimeDisplay = mnuTimeDisplay.Checked
+            sTemp.SkinID = mnuSkins(intSkinID).Text
+            sTemp.SettingWrite()
         End If
     End Sub
 
